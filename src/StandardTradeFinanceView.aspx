@@ -1,5 +1,5 @@
 <%@ Page Language="VB" AutoEventWireup="false" MasterPageFile="~/HelpDesk.master"
-    CodeFile="StandardTradeFinanceView.aspx.vb" Inherits="StandardTradeFinanceView"
+    CodeBehind="StandardTradeFinanceView.aspx.vb" Inherits="StandardTradeFinanceView"
     Title="Untitled Page" theme="bank_theme1" %>
 <asp:Content ID="Content1" ContentPlaceHolderID="CPH_HelpDesk" runat="server" >
     <table>

@@ -95,6 +95,15 @@ Partial Public Class StandardTradeFinanceView
     End Sub
 
 
+    Protected Sub uxClear_Click(ByVal sender As Object, ByVal e As EventArgs) Handles uxClear.Click
+        Me.uxSystemID.Text = ""
+        Me.uxProduct.SelectedValue = "0"
+        Me.uxFromDate.Text = ""
+        Me.uxToDate.Text = ""
+        Me.uxStdTradeGrid.DataSource = Nothing
+        Me.uxStdTradeGrid.DataBind()
+    End Sub
+
     Private Function ValidateDate() As Boolean
         Dim strfrmDate As Date
         Dim strtoDate As Date
