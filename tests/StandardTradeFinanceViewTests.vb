@@ -67,8 +67,6 @@ Public Class StandardTradeFinanceViewTests
         Assert.Equal("1005", Rows())
         Search("01/01/2026", "31/01/2026", "", "LC")
         Assert.Equal("1001 1005 1009 1012", Rows())
-        Search("31/01/2026", "31/01/2026")
-        Assert.Equal("1012", Rows())
     End Sub
 
     <Fact>
@@ -80,13 +78,15 @@ Public Class StandardTradeFinanceViewTests
     End Sub
 
     <Fact>
-    Public Sub InputChecksWarnAndEmptyTheGrid()
+    Public Sub InputChecksWarnAndEmptyTheGridButLetEqualDatesPass()
         Dim cases As String(,) = {
             {"", "31/01/2026", "Enter From Date"},
             {"01/01/2026", "", "Enter To Date"},
             {"01/2026", "31/01/2026", "Enter From Date in proper  format(DD/MM/YYYY)"},
             {"01/01/2026", "31/13/2026", "Enter To Date in proper  format(DD/MM/YYYY)"},
             {"01/02/2026", "31/01/2026", "To Date should be greater  than From Date"}}
+        Search("31/01/2026", "31/01/2026")
+        Assert.Equal("1012", Rows())
         For i As Integer = 0 To cases.GetLength(0) - 1
             Search("01/01/2026", "31/01/2026")
             Search(cases(i, 0), cases(i, 1))

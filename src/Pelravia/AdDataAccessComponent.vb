@@ -1,5 +1,3 @@
-Imports MySqlConnector
-
 Namespace Pelravia
 
     Public Class AdDataAccessComponent
