@@ -12,7 +12,6 @@ Partial Public Class StandardTradeFinanceView
     Private Sub LoadStdViewTradeCalendar()
         Dim dsStdTradeCal As DataSet
         Dim dtFromDate As New Date
-        Dim dOptions As AdDataAccessOptions = New AdDataAccessOptions()
         Dim param As Dictionary(Of String, Object) = New Dictionary(Of String, Object)
         dsStdTradeCal = New DataSet
         Dim dtToDate As New Date
