@@ -104,11 +104,11 @@ Partial Public Class StandardTradeFinanceView
     End Sub
 
     Private Function ValidateDate() As Boolean
-        Dim strfrmDate As Date
-        Dim strtoDate As Date
-        Dim dvalue As String
+        Dim dtFromDate As Date
+        Dim dtToDate As Date
+        Dim strDateName As String
         Dim bRetVal As Boolean = True
-        dvalue = ""
+        strDateName = ""
         Try
             If uxFromDate.Text.Trim = "" Then
                 bRetVal = False
@@ -122,20 +122,20 @@ Partial Public Class StandardTradeFinanceView
             End If
 
             If uxFromDate.Text.Trim <> "" Then
-                dvalue = "From"
-                ' dvalue is set before parsing, so a failed parse names the field that failed.
+                strDateName = "From"
+                ' strDateName is set before parsing, so a failed parse names the field that failed.
                 ' Input with fewer than three slash-separated parts throws and gets the format
                 ' message; text after a third slash is dropped.
-                strfrmDate = String.Format("{0}/{1}/{2}", uxFromDate.Text.Split("/")(0), uxFromDate.Text.Split("/")(1), uxFromDate.Text.Split("/")(2))
+                dtFromDate = String.Format("{0}/{1}/{2}", uxFromDate.Text.Split("/")(0), uxFromDate.Text.Split("/")(1), uxFromDate.Text.Split("/")(2))
             End If
 
             If uxToDate.Text.Trim <> "" Then
-                dvalue = "To"
-                strtoDate = String.Format("{0}/{1}/{2}", uxToDate.Text.Split("/")(0), uxToDate.Text.Split("/")(1), uxToDate.Text.Split("/")(2))
+                strDateName = "To"
+                dtToDate = String.Format("{0}/{1}/{2}", uxToDate.Text.Split("/")(0), uxToDate.Text.Split("/")(1), uxToDate.Text.Split("/")(2))
             End If
 
             ' Equal dates pass, so a single-day range is allowed.
-            If strtoDate < strfrmDate Then
+            If dtToDate < dtFromDate Then
                 ' Exit Function returns the implicit ValidateDate value, which is False here;
                 ' bRetVal is only returned by the last line.
                 ValidateDate = False
@@ -145,7 +145,7 @@ Partial Public Class StandardTradeFinanceView
 
         Catch ex As Exception
             bRetVal = False
-            MessageBox.Show("Enter " & dvalue & " Date in proper  format(DD/MM/YYYY)", MessageBox.eMessageType.Warning)
+            MessageBox.Show("Enter " & strDateName & " Date in proper  format(DD/MM/YYYY)", MessageBox.eMessageType.Warning)
 
         End Try
         Return bRetVal
